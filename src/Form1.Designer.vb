@@ -165,7 +165,7 @@ Partial Class Form1
         'fbdChangeFolder
         '
         Me.fbdChangeFolder.Description = "Click folder to view contents of."
-        Me.fbdChangeFolder.RootFolder = System.Environment.SpecialFolder.Favorites
+        Me.fbdChangeFolder.RootFolder = System.Environment.SpecialFolder.UserProfile
         Me.fbdChangeFolder.ShowNewFolderButton = False
         '
         'btnNewFolder
@@ -189,7 +189,7 @@ Partial Class Form1
         'fbdMove
         '
         Me.fbdMove.Description = "Choose folder to move items to."
-        Me.fbdMove.RootFolder = System.Environment.SpecialFolder.Favorites
+        Me.fbdMove.RootFolder = System.Environment.SpecialFolder.UserProfile
         '
         'ListViewFolders
         '

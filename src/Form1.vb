@@ -159,9 +159,9 @@ Public Class Form1
                                   "No Favorite Selected Notice", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
 
-        sFavFile = My.Settings.FavoritesFolderPathMain
+        sFavFile = txtFavFolder.Text.Trim
         Try
-            For Each myItemView As ListViewItem In ListViewFavorites.Items
+            For Each myItemView As ListViewItem In ListViewFavorites.Items.Cast(Of ListViewItem).ToList
                 If myItemView.Checked Then
                     Dim sText As String = myItemView.Text.ToString
                     My.Computer.FileSystem.DeleteFile(sFavFile & sText & ".url", Microsoft.VisualBasic.FileIO.UIOption.AllDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
@@ -578,7 +578,7 @@ Public Class Form1
         Dim fbd As New FolderBrowserDialog
         Dim resFolderResult As DialogResult
 
-        fbd.RootFolder = System.Environment.SpecialFolder.Favorites
+        fbd.RootFolder = System.Environment.SpecialFolder.UserProfile
         fbd.Description = "Click button below to make new folder" & vbCrLf & _
                           "Then click 'ok' when done"
         resFolderResult = fbd.ShowDialog
@@ -611,7 +611,7 @@ Public Class Form1
 
             sMoveTo = fbdMove.SelectedPath + "\"
             Try
-                For Each myItemView In ListViewFavorites.Items
+                For Each myItemView In ListViewFavorites.Items.Cast(Of ListViewItem).ToList
                     If myItemView.Checked Then
                         sText = myItemView.Text.ToString
                         File.Move(sMoveFrom + sText + ".url", sMoveTo + sText + ".url")
@@ -639,7 +639,7 @@ Public Class Form1
 
         sCooks = My.Settings.FavoritesFolderPathMain
         Try
-            For Each myItemView As ListViewItem In ListViewFolders.Items
+            For Each myItemView As ListViewItem In ListViewFolders.Items.Cast(Of ListViewItem).ToList
                 If myItemView.Checked Then
                     sFolderName = myItemView.Text.ToString
                     My.Computer.FileSystem.DeleteDirectory(sCooks & sFolderName, Microsoft.VisualBasic.FileIO.UIOption.AllDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)

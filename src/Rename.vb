@@ -1,0 +1,3 @@
+Public Class Rename
+
+End Class

@@ -45,6 +45,7 @@ Partial Class Rename
         Me.txtOldName.ReadOnly = True
         Me.txtOldName.Size = New System.Drawing.Size(252, 20)
         Me.txtOldName.TabIndex = 1
+        Me.txtOldName.TabStop = False
         '
         'Label2
         '

@@ -1,5 +1,3 @@
-Imports Favorites_Manager
-
 ' Form1's jobs, each run as the program joins it, with Form1 made behind the licence check.
 Public Class Form1Tests
 
@@ -22,17 +20,19 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub FoldersAreListedWithTheirNumberOfFilesAndTheCount()
+    Public Sub LoadListsTheFoldersWithTheirNumberOfFilesAndTheCount()
         Dim folder = MakeFavorites()
         Directory.CreateDirectory(folder & "Links")
         Directory.CreateDirectory(folder & "News")
         File.WriteAllText(folder & "News/a.url", "")
         File.WriteAllText(folder & "News/b.url", "")
-        Dim form = OpenForm1(folder)
-        Click(form.btnNewFolder, Reply(DialogResult.OK))
-        Assert.Equal({"/Links", "/News"}, Names(form.ListViewFolders))
-        Assert.Equal("2", form.ListViewFolders.FindItemWithText("/News").SubItems(1).Text)
-        Assert.Equal("Existing Folders (2)", form.ListViewFolders.Columns(0).Text)
+        UseFolder(folder)
+        Using form As New Form1
+            Run(AddressOf form.Show, Reply(DialogResult.No))
+            Assert.Equal({"/Links", "/News"}, Names(form.ListViewFolders))
+            Assert.Equal("2", form.ListViewFolders.FindItemWithText("/News").SubItems(1).Text)
+            Assert.Equal("Existing Folders (2)", form.ListViewFolders.Columns(0).Text)
+        End Using
     End Sub
 
     <Fact>
@@ -171,8 +171,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub DemoModeListsAtMost15FavoritesAndDisablesBothDeleteButtons()
-        Favorites_Manager.My.MySettings.Default.FavoritesFolderPathMain = MakeFavorites(Enumerable.Range(1, 16).Select(Function(n) "f" & n).ToArray)
-        Favorites_Manager.My.MySettings.Default.SettingsUpgraded = True
+        UseFolder(MakeFavorites(Enumerable.Range(1, 16).Select(Function(n) "f" & n).ToArray))
         Using form As New Form1
             Run(AddressOf form.Show, Reply(DialogResult.No))
             Assert.StartsWith("Invalid License Notice", Seen(0))
@@ -184,7 +183,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub RegisteringAsksAgainForBadEmailsAndCancelGivesDemoMode()
-        Favorites_Manager.My.MySettings.Default.FavoritesFolderPathMain = MakeFavorites("a")
+        UseFolder(MakeFavorites("a"))
         Dim enter = Function(email1 As String, email2 As String) As Action(Of Form)
                         Return Sub(window)
                                    Dim form = CType(window, register)

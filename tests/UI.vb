@@ -21,9 +21,16 @@ Friend Module UI
         Return folder & "\"
     End Function
 
+    ' Points the program at folder, for a user whose settings are upgraded already (Form1_Load's
+    ' first upgrade reads them again from disk).
+    Friend Sub UseFolder(folder As String)
+        Favorites_Manager.My.MySettings.Default.SettingsUpgraded = True
+        Favorites_Manager.My.MySettings.Default.FavoritesFolderPathMain = folder
+    End Sub
+
     ' Form1 on the given folder, made without its Load (so behind the licence check), listed by its refresh button.
     Friend Function OpenForm1(folder As String) As Favorites_Manager.Form1
-        Favorites_Manager.My.MySettings.Default.FavoritesFolderPathMain = folder
+        UseFolder(folder)
         Dim form As New Favorites_Manager.Form1
         Click(form.btnGetCookies)
         Return form

@@ -4,8 +4,8 @@ Public Class Form1Tests
     <Fact>
     Public Sub StartMakesForm1TheMainFormWithItsResources()
         Dim application As New Favorites_Manager.My.MyApplication
-        GetType(ApplicationServices.WindowsFormsApplicationBase).GetMethod("OnCreateMainForm", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(application, Nothing)
-        Dim main = CType(GetType(ApplicationServices.WindowsFormsApplicationBase).GetProperty("MainForm", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(application), Form1)
+        GetType(ApplicationServices.WindowsFormsApplicationBase).GetMethod("OnCreateMainForm", NonPublic).Invoke(application, Nothing)
+        Dim main = CType(GetType(ApplicationServices.WindowsFormsApplicationBase).GetProperty("MainForm", NonPublic).GetValue(application), Form1)
         Assert.NotNull(main.Icon)
         Assert.NotNull(main.btnGoIE.Image)
         Assert.NotNull(main.ExitToolStripMenuItem.Image)

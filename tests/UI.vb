@@ -5,7 +5,7 @@
 ' form), in turn, noting what each one said.
 Friend Module UI
 
-    Private ReadOnly NonPublic As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+    Friend ReadOnly NonPublic As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
 
     ' What the modal windows said, in order: "caption: text" for a message box, else the caption.
     Friend Seen As New List(Of String)

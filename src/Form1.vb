@@ -52,6 +52,7 @@ Public Class Form1
         Dim indexvalue As Integer
 
         Dim sMainFavFolder As String = My.Settings.FavoritesFolderPathMain
+        If Directory.Exists(sMainFavFolder) = False Then Exit Sub
         For Each Folder As String In System.IO.Directory.GetDirectories(sMainFavFolder)
             indexvalue = Folder.IndexOf("orites\")
             Dim fImagesInFolder As String() = System.IO.Directory.GetFiles(Folder)
@@ -106,6 +107,7 @@ Public Class Form1
         Dim sLink As String = ""
         ' Display files by enumerating the array.
         For Each FI In SI.GetFiles
+            sLink = ""
             ' Display a file. Use the FileInfo class.
             Dim sr As StreamReader = FI.OpenText()
             Do While sr.Peek() >= 0
@@ -254,11 +256,11 @@ Public Class Form1
                                   & "Proceed? Y/N", "Delete All Warning", _
                                   MessageBoxButtons.YesNo, MessageBoxIcon.Warning)
         If (sResult = System.Windows.Forms.DialogResult.Yes) Then
-            sCooks = My.Settings.FavoritesFolderPathMain
+            sCooks = txtFavFolder.Text.Trim
             Try
-                For Each myItemView As ListViewItem In ListViewFavorites.Items
+                For Each myItemView As ListViewItem In ListViewFavorites.Items.Cast(Of ListViewItem).ToList
                     sText = myItemView.Text.ToString
-                    File.Delete(sCooks & sText)
+                    File.Delete(sCooks & sText & ".url")
                     ListViewFavorites.Items.Remove(myItemView) 'Remove from listview
                 Next
             Catch ex As Exception
@@ -674,7 +676,13 @@ Public Class Form1
         sResult = Rename.ShowDialog()
         If sResult = Windows.Forms.DialogResult.OK Then
             sNewName = Rename.txtNewName.Text.Trim
-            My.Computer.FileSystem.RenameFile(sCookFolder & sOldName & ".url", sNewName & ".url")
+            Try
+                My.Computer.FileSystem.RenameFile(sCookFolder & sOldName & ".url", sNewName & ".url")
+            Catch ex As Exception
+                MessageBox.Show("An error occurred renaming your file" & vbCrLf _
+                                & "Error is: " & ex.Message, _
+                                "File Rename Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            End Try
             GetFavorites()
         End If
     End Sub

@@ -13,10 +13,15 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub RefreshListsEachFavoriteWithItsAddressAndTheCount()
-        Dim form = OpenForm1(MakeFavorites("a", "b"))
-        Assert.Equal({"a", "b"}, Names(form.ListViewFavorites))
+        Dim folder = MakeFavorites("a", "b")
+        File.WriteAllText(folder & "desktop.ini", "[.ShellClassInfo]")
+        File.WriteAllText(folder & "Thumbs.db", "")
+        Dim form = OpenForm1(folder)
+        Assert.Equal({"a", "b", "desktop.ini", "Thumbs.db"}, Names(form.ListViewFavorites))
         Assert.Equal("http://b.example/", form.ListViewFavorites.FindItemWithText("b").SubItems(1).Text)
-        Assert.Equal("Favorite File Name (2)", form.ListViewFavorites.Columns(0).Text)
+        Assert.Equal("", form.ListViewFavorites.FindItemWithText("desktop.ini").SubItems(1).Text)
+        Assert.Equal("", form.ListViewFavorites.FindItemWithText("Thumbs.db").SubItems(1).Text)
+        Assert.Equal("Favorite File Name (4)", form.ListViewFavorites.Columns(0).Text)
     End Sub
 
     <Fact>
@@ -32,6 +37,12 @@ Public Class Form1Tests
             Assert.Equal({"/Links", "/News"}, Names(form.ListViewFolders))
             Assert.Equal("2", form.ListViewFolders.FindItemWithText("/News").SubItems(1).Text)
             Assert.Equal("Existing Folders (2)", form.ListViewFolders.Columns(0).Text)
+        End Using
+        UseFolder(folder & "Gone\")
+        Using form As New Form1
+            Run(AddressOf form.Show, Reply(DialogResult.No), Reply(DialogResult.OK))
+            Assert.StartsWith("Favorites Folder Path Error", Seen(1))
+            Assert.Empty(form.ListViewFolders.Items)
         End Using
     End Sub
 
@@ -55,16 +66,19 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub DeleteCheckedDeletesInTheFolderShownAfterChangeFolder()
-        Dim main = MakeFavorites("a")
-        Dim other = MakeFavorites("a")
+    Public Sub DeleteCheckedAndDeleteAllDeleteInTheFolderShownAfterChangeFolder()
+        Dim main = MakeFavorites("a", "b", "c")
+        Dim other = MakeFavorites("a", "b", "c")
         Dim form = OpenForm1(main)
         form.fbdChangeFolder.SelectedPath = other
         Click(form.btnChangeFolder, Reply(DialogResult.OK))
         Check(form.ListViewFavorites, "a")
         Click(form.btnDeleteChecked)
         Assert.False(File.Exists(other & "a.url"))
-        Assert.True(File.Exists(main & "a.url"))
+        Click(form.btnDeleteCookiesAll, Reply(DialogResult.Yes))
+        Assert.Empty(form.ListViewFavorites.Items)
+        Assert.Empty(Directory.GetFiles(other))
+        Assert.Equal(3, Directory.GetFiles(main).Length)
     End Sub
 
     <Fact>
@@ -103,11 +117,17 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub RenameWithTwoCheckedSaysOnlyOne()
+    Public Sub RenameWithTwoCheckedOrToATakenNameSaysSoAndRenamesNothing()
         Dim form = OpenForm1(MakeFavorites("a", "b"))
         Check(form.ListViewFavorites, "a", "b")
         Click(form.btnRename, Reply(DialogResult.OK))
         Assert.EndsWith("Only one!", Seen(0))
+        Check(form.ListViewFavorites, "a")
+        Click(form.btnRename, Sub(window)
+                                  CType(window, Rename).txtNewName.Text = "b"
+                                  CType(window, Rename).btnOK.PerformClick()
+                              End Sub, Reply(DialogResult.OK))
+        Assert.StartsWith("File Rename Error", Seen(1))
         Assert.Equal({"a", "b"}, Names(form.ListViewFavorites))
     End Sub
 

@@ -55,7 +55,7 @@ Friend Module UI
     End Function
 
     ' Runs job, answering the modal windows it opens with answers, one each; a window that has no
-    ' answer left is cancelled, and the test fails.
+    ' answer left is cancelled, and the test fails, as it does on an error that the job leaves unhandled.
     Friend Sub Run(job As Action, ParamArray answers As Action(Of Form)())
         Seen.Clear()
         Dim waiting As New Queue(Of Action(Of Form))(answers)
@@ -74,11 +74,14 @@ Friend Module UI
                     waiting.Dequeue()(window)
                 End If
             End Sub
+        Dim unhandled As Threading.ThreadExceptionEventHandler = Sub(sender, e) Seen.Add("Unhandled: " & e.Exception.Message)
+        AddHandler Application.ThreadException, unhandled
         timer.Start()
         Try
             job()
         Finally
             timer.Dispose()
+            RemoveHandler Application.ThreadException, unhandled
         End Try
         Assert.True(waiting.Count = 0, "Windows answered: " & String.Join(" | ", Seen))
         Assert.Equal(answers.Length, Seen.Count)

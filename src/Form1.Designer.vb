@@ -26,16 +26,16 @@ Partial Class Form1
         Me.ListViewFavorites = New System.Windows.Forms.ListView()
         Me.ColumnHeader1 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.ColumnHeader2 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
-        Me.btnDeleteCookiesAll = New System.Windows.Forms.Button()
+        Me.btnDeleteAll = New System.Windows.Forms.Button()
         Me.btnDeleteChecked = New System.Windows.Forms.Button()
         Me.txtFavFolder = New System.Windows.Forms.TextBox()
         Me.MenuStrip1 = New System.Windows.Forms.MenuStrip()
         Me.FileToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ExitToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SettingsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.CookiesFolderPathToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FavoritesFolderPathToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.HelpToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.OnlineHToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.HelpFilesToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.AboutToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.fbdChangeFolder = New System.Windows.Forms.FolderBrowserDialog()
         Me.btnNewFolder = New System.Windows.Forms.Button()
@@ -50,7 +50,7 @@ Partial Class Form1
         Me.btnGoChrome = New System.Windows.Forms.Button()
         Me.btnChangeFolder = New System.Windows.Forms.Button()
         Me.btnGoIE = New System.Windows.Forms.Button()
-        Me.btnGetCookies = New System.Windows.Forms.Button()
+        Me.btnGetFavorites = New System.Windows.Forms.Button()
         Me.MenuStrip1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -77,15 +77,15 @@ Partial Class Form1
         Me.ColumnHeader2.Text = "Website"
         Me.ColumnHeader2.Width = 150
         '
-        'btnDeleteCookiesAll
+        'btnDeleteAll
         '
-        Me.btnDeleteCookiesAll.Location = New System.Drawing.Point(732, 105)
-        Me.btnDeleteCookiesAll.Name = "btnDeleteCookiesAll"
-        Me.btnDeleteCookiesAll.Size = New System.Drawing.Size(75, 23)
-        Me.btnDeleteCookiesAll.TabIndex = 4
-        Me.btnDeleteCookiesAll.Text = "Delete All"
-        Me.btnDeleteCookiesAll.UseVisualStyleBackColor = True
-        Me.btnDeleteCookiesAll.Visible = False
+        Me.btnDeleteAll.Location = New System.Drawing.Point(732, 105)
+        Me.btnDeleteAll.Name = "btnDeleteAll"
+        Me.btnDeleteAll.Size = New System.Drawing.Size(75, 23)
+        Me.btnDeleteAll.TabIndex = 4
+        Me.btnDeleteAll.Text = "Delete All"
+        Me.btnDeleteAll.UseVisualStyleBackColor = True
+        Me.btnDeleteAll.Visible = False
         '
         'btnDeleteChecked
         '
@@ -129,31 +129,31 @@ Partial Class Form1
         '
         'SettingsToolStripMenuItem
         '
-        Me.SettingsToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CookiesFolderPathToolStripMenuItem})
+        Me.SettingsToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FavoritesFolderPathToolStripMenuItem})
         Me.SettingsToolStripMenuItem.Name = "SettingsToolStripMenuItem"
         Me.SettingsToolStripMenuItem.Size = New System.Drawing.Size(61, 20)
         Me.SettingsToolStripMenuItem.Text = "Settings"
         '
-        'CookiesFolderPathToolStripMenuItem
+        'FavoritesFolderPathToolStripMenuItem
         '
-        Me.CookiesFolderPathToolStripMenuItem.Image = My.Resources.Resources.folder
-        Me.CookiesFolderPathToolStripMenuItem.Name = "CookiesFolderPathToolStripMenuItem"
-        Me.CookiesFolderPathToolStripMenuItem.Size = New System.Drawing.Size(193, 22)
-        Me.CookiesFolderPathToolStripMenuItem.Text = "Favorites Folder Path..."
+        Me.FavoritesFolderPathToolStripMenuItem.Image = My.Resources.Resources.folder
+        Me.FavoritesFolderPathToolStripMenuItem.Name = "FavoritesFolderPathToolStripMenuItem"
+        Me.FavoritesFolderPathToolStripMenuItem.Size = New System.Drawing.Size(193, 22)
+        Me.FavoritesFolderPathToolStripMenuItem.Text = "Favorites Folder Path..."
         '
         'HelpToolStripMenuItem
         '
-        Me.HelpToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.OnlineHToolStripMenuItem, Me.AboutToolStripMenuItem})
+        Me.HelpToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.HelpFilesToolStripMenuItem, Me.AboutToolStripMenuItem})
         Me.HelpToolStripMenuItem.Name = "HelpToolStripMenuItem"
         Me.HelpToolStripMenuItem.Size = New System.Drawing.Size(44, 20)
         Me.HelpToolStripMenuItem.Text = "Help"
         '
-        'OnlineHToolStripMenuItem
+        'HelpFilesToolStripMenuItem
         '
-        Me.OnlineHToolStripMenuItem.Image = My.Resources.Resources.help
-        Me.OnlineHToolStripMenuItem.Name = "OnlineHToolStripMenuItem"
-        Me.OnlineHToolStripMenuItem.Size = New System.Drawing.Size(134, 22)
-        Me.OnlineHToolStripMenuItem.Text = "Help Files..."
+        Me.HelpFilesToolStripMenuItem.Image = My.Resources.Resources.help
+        Me.HelpFilesToolStripMenuItem.Name = "HelpFilesToolStripMenuItem"
+        Me.HelpFilesToolStripMenuItem.Size = New System.Drawing.Size(134, 22)
+        Me.HelpFilesToolStripMenuItem.Text = "Help Files..."
         '
         'AboutToolStripMenuItem
         '
@@ -268,14 +268,14 @@ Partial Class Form1
         Me.btnGoIE.TabIndex = 6
         Me.btnGoIE.UseVisualStyleBackColor = True
         '
-        'btnGetCookies
+        'btnGetFavorites
         '
-        Me.btnGetCookies.Image = My.Resources.Resources.refresh_32
-        Me.btnGetCookies.Location = New System.Drawing.Point(12, 32)
-        Me.btnGetCookies.Name = "btnGetCookies"
-        Me.btnGetCookies.Size = New System.Drawing.Size(51, 45)
-        Me.btnGetCookies.TabIndex = 1
-        Me.btnGetCookies.UseVisualStyleBackColor = True
+        Me.btnGetFavorites.Image = My.Resources.Resources.refresh_32
+        Me.btnGetFavorites.Location = New System.Drawing.Point(12, 32)
+        Me.btnGetFavorites.Name = "btnGetFavorites"
+        Me.btnGetFavorites.Size = New System.Drawing.Size(51, 45)
+        Me.btnGetFavorites.TabIndex = 1
+        Me.btnGetFavorites.UseVisualStyleBackColor = True
         '
         'Form1
         '
@@ -294,9 +294,9 @@ Partial Class Form1
         Me.Controls.Add(Me.txtFavFolder)
         Me.Controls.Add(Me.btnGoIE)
         Me.Controls.Add(Me.btnDeleteChecked)
-        Me.Controls.Add(Me.btnDeleteCookiesAll)
+        Me.Controls.Add(Me.btnDeleteAll)
         Me.Controls.Add(Me.ListViewFavorites)
-        Me.Controls.Add(Me.btnGetCookies)
+        Me.Controls.Add(Me.btnGetFavorites)
         Me.Controls.Add(Me.MenuStrip1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
@@ -311,20 +311,20 @@ Partial Class Form1
 
     End Sub
 
-    Friend WithEvents btnGetCookies As System.Windows.Forms.Button
+    Friend WithEvents btnGetFavorites As System.Windows.Forms.Button
     Friend WithEvents ListViewFavorites As System.Windows.Forms.ListView
     Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
     Friend WithEvents ColumnHeader2 As System.Windows.Forms.ColumnHeader
-    Friend WithEvents btnDeleteCookiesAll As System.Windows.Forms.Button
+    Friend WithEvents btnDeleteAll As System.Windows.Forms.Button
     Friend WithEvents btnDeleteChecked As System.Windows.Forms.Button
     Friend WithEvents btnGoIE As System.Windows.Forms.Button
     Friend WithEvents txtFavFolder As System.Windows.Forms.TextBox
     Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
     Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SettingsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents CookiesFolderPathToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FavoritesFolderPathToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents OnlineHToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpFilesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents AboutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents btnChangeFolder As System.Windows.Forms.Button

@@ -150,7 +150,7 @@ Public Class Form1
         Dim item As ListViewItem = ListViewFolders.Items.Add(FolderName)
         item.SubItems.Add(QTY)
     End Sub
-    Private Sub ButtonGetCookies_Click_1(sender As System.Object, e As System.EventArgs) Handles btnGetCookies.Click
+    Private Sub btnGetFavorites_Click(sender As System.Object, e As System.EventArgs) Handles btnGetFavorites.Click
         GetFavorites()
     End Sub
 
@@ -247,20 +247,20 @@ Public Class Form1
                             "File View Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
-    Private Sub btnDeleteCookiesAll_Click(sender As System.Object, e As System.EventArgs) Handles btnDeleteCookiesAll.Click
+    Private Sub btnDeleteAll_Click(sender As System.Object, e As System.EventArgs) Handles btnDeleteAll.Click
         Dim sText As String
         Dim sResult As DialogResult
-        Dim sCooks As String = ""
+        Dim sFavFolder As String = ""
         sText = ""
         sResult = MessageBox.Show("Warning, you are about to delete all cookies!" & vbCrLf _
                                   & "Proceed? Y/N", "Delete All Warning", _
                                   MessageBoxButtons.YesNo, MessageBoxIcon.Warning)
         If (sResult = System.Windows.Forms.DialogResult.Yes) Then
-            sCooks = txtFavFolder.Text.Trim
+            sFavFolder = txtFavFolder.Text.Trim
             Try
                 For Each myItemView As ListViewItem In ListViewFavorites.Items.Cast(Of ListViewItem).ToList
                     sText = myItemView.Text.ToString
-                    File.Delete(sCooks & sText & ".url")
+                    File.Delete(sFavFolder & sText & ".url")
                     ListViewFavorites.Items.Remove(myItemView) 'Remove from listview
                 Next
             Catch ex As Exception
@@ -272,7 +272,7 @@ Public Class Form1
 
     End Sub
 
-    Private Sub CookiesFolderPathToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles CookiesFolderPathToolStripMenuItem.Click
+    Private Sub FavoritesFolderPathToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles FavoritesFolderPathToolStripMenuItem.Click
         Misc.Show()
     End Sub
 
@@ -280,7 +280,7 @@ Public Class Form1
         about.Show()
     End Sub
 
-    Private Sub OnlineHToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles OnlineHToolStripMenuItem.Click
+    Private Sub HelpFilesToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles HelpFilesToolStripMenuItem.Click
         Process.Start("http://www.favmanager-help.example/sphelp/favmanager.html")
     End Sub
 
@@ -632,19 +632,19 @@ Public Class Form1
 
     Private Sub btnDeleteFolder_Click(sender As System.Object, e As System.EventArgs) Handles btnDeleteFolder.Click
         Dim sFolderName As String
-        Dim sCooks As String = ""
+        Dim sMainFavFolder As String = ""
         If ListViewFolders.CheckedItems.Count = 0 Then
             MessageBox.Show("Must select a folder(s) by checking a box", _
                                   "No Folder Selected Notice", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End If
 
-        sCooks = My.Settings.FavoritesFolderPathMain
+        sMainFavFolder = My.Settings.FavoritesFolderPathMain
         Try
             For Each myItemView As ListViewItem In ListViewFolders.Items.Cast(Of ListViewItem).ToList
                 If myItemView.Checked Then
                     sFolderName = myItemView.Text.ToString
-                    My.Computer.FileSystem.DeleteDirectory(sCooks & sFolderName, Microsoft.VisualBasic.FileIO.UIOption.AllDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
+                    My.Computer.FileSystem.DeleteDirectory(sMainFavFolder & sFolderName, Microsoft.VisualBasic.FileIO.UIOption.AllDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
                     ListViewFolders.Items.Remove(myItemView) 'Remove from listview
                 End If
 
@@ -660,7 +660,7 @@ Public Class Form1
 
     Private Sub btnRename_Click(sender As System.Object, e As System.EventArgs) Handles btnRename.Click
         Dim sOldName As String
-        Dim sCookFolder As String
+        Dim sFavFolder As String
         Dim sResult As DialogResult
         Dim sNewName As String
         If ListViewFavorites.CheckedItems.Count <> 1 Then
@@ -671,13 +671,13 @@ Public Class Form1
         'record name of checked item
         sOldName = ListViewFavorites.CheckedItems(0).Text
         Rename.txtOldName.Text = sOldName
-        sCookFolder = txtFavFolder.Text.Trim
+        sFavFolder = txtFavFolder.Text.Trim
 
         sResult = Rename.ShowDialog()
         If sResult = Windows.Forms.DialogResult.OK Then
             sNewName = Rename.txtNewName.Text.Trim
             Try
-                My.Computer.FileSystem.RenameFile(sCookFolder & sOldName & ".url", sNewName & ".url")
+                My.Computer.FileSystem.RenameFile(sFavFolder & sOldName & ".url", sNewName & ".url")
             Catch ex As Exception
                 MessageBox.Show("An error occurred renaming your file" & vbCrLf _
                                 & "Error is: " & ex.Message, _

@@ -75,7 +75,7 @@ Public Class Form1Tests
         Check(form.ListViewFavorites, "a")
         Click(form.btnDeleteChecked)
         Assert.False(File.Exists(other & "a.url"))
-        Click(form.btnDeleteCookiesAll, Reply(DialogResult.Yes))
+        Click(form.btnDeleteAll, Reply(DialogResult.Yes))
         Assert.Empty(form.ListViewFavorites.Items)
         Assert.Empty(Directory.GetFiles(other))
         Assert.Equal(3, Directory.GetFiles(main).Length)
@@ -230,13 +230,13 @@ Public Class Form1Tests
     Public Sub FavoritesFolderPathSavedInMiscEndsInBackslashAndIsListedNext()
         Dim other = MakeFavorites("x")
         Using form = OpenForm1(MakeFavorites("a"))
-            form.CookiesFolderPathToolStripMenuItem.PerformClick()
+            form.FavoritesFolderPathToolStripMenuItem.PerformClick()
             Dim settings = Application.OpenForms.OfType(Of Misc).Single
             settings.txtFavoritesFolderPath.Text = other.TrimEnd("\"c)
             Click(settings.btnSave)
             Assert.True(settings.IsDisposed)
             Assert.Equal(other, Favorites_Manager.My.MySettings.Default.FavoritesFolderPathMain)
-            Click(form.btnGetCookies)
+            Click(form.btnGetFavorites)
             Assert.Equal({"x"}, Names(form.ListViewFavorites))
         End Using
     End Sub

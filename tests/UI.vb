@@ -32,7 +32,7 @@ Friend Module UI
     Friend Function OpenForm1(folder As String) As Favorites_Manager.Form1
         UseFolder(folder)
         Dim form As New Favorites_Manager.Form1
-        Click(form.btnGetCookies)
+        Click(form.btnGetFavorites)
         Return form
     End Function
 

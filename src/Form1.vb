@@ -55,8 +55,8 @@ Public Class Form1
         If Directory.Exists(sMainFavFolder) = False Then Exit Sub
         For Each Folder As String In System.IO.Directory.GetDirectories(sMainFavFolder)
             indexvalue = Folder.IndexOf("orites\")
-            Dim fImagesInFolder As String() = System.IO.Directory.GetFiles(Folder)
-            For Each fiImage As String In fImagesInFolder
+            Dim sFilesInFolder As String() = System.IO.Directory.GetFiles(Folder)
+            For Each sFile As String In sFilesInFolder
                 count = count + 1
 
             Next
@@ -70,28 +70,28 @@ Public Class Form1
     End Sub
 
     Private Sub GetFavorites()
-        Dim SI As IO.DirectoryInfo
+        Dim DI As IO.DirectoryInfo
         Dim FI As IO.FileInfo
         Dim iTotalFavs As Integer
         Dim iExtLen As Integer
         Dim iLinkPos As Integer
         Dim sLine As String
-        Dim sFavFile As String = ""
+        Dim sFavFolder As String = ""
         Dim sURL As String = ""
         Dim favcount As Integer = 0
 
         If bHasFolderChanged = False Then
             txtFavFolder.Text = My.Settings.FavoritesFolderPathMain
-            sFavFile = My.Settings.FavoritesFolderPathMain
+            sFavFolder = My.Settings.FavoritesFolderPathMain
         Else
             txtFavFolder.Text = sNewFolderPath
-            sFavFile = sNewFolderPath
+            sFavFolder = sNewFolderPath
         End If
 
         'Clear contents of window
         ListViewFavorites.Items.Clear()
 
-        If Directory.Exists(sFavFile) = False Then
+        If Directory.Exists(sFavFolder) = False Then
             MessageBox.Show("Unable to locate usual location for Favorites folder" & vbCrLf _
                             & "Please go to Misc Settings and set folder paths", _
                             "Favorites Folder Path Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -99,14 +99,14 @@ Public Class Form1
         End If
 
         ' Create the information object.
-        SI = New IO.DirectoryInfo(sFavFile)
+        DI = New IO.DirectoryInfo(sFavFolder)
 
         iTotalFavs = 0
         iExtLen = 0
         Dim sFn As String = ""
         Dim sLink As String = ""
         ' Display files by enumerating the array.
-        For Each FI In SI.GetFiles
+        For Each FI In DI.GetFiles
             sLink = ""
             ' Display a file. Use the FileInfo class.
             Dim sr As StreamReader = FI.OpenText()
@@ -155,18 +155,18 @@ Public Class Form1
     End Sub
 
     Private Sub btnDeleteChecked_Click(sender As System.Object, e As System.EventArgs) Handles btnDeleteChecked.Click
-        Dim sFavFile As String = ""
+        Dim sFavFolder As String = ""
         If ListViewFavorites.CheckedItems.Count = 0 Then
             MessageBox.Show("Must select a Fav by checking a box", _
                                   "No Favorite Selected Notice", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
 
-        sFavFile = txtFavFolder.Text.Trim
+        sFavFolder = txtFavFolder.Text.Trim
         Try
             For Each myItemView As ListViewItem In ListViewFavorites.Items.Cast(Of ListViewItem).ToList
                 If myItemView.Checked Then
                     Dim sText As String = myItemView.Text.ToString
-                    My.Computer.FileSystem.DeleteFile(sFavFile & sText & ".url", Microsoft.VisualBasic.FileIO.UIOption.AllDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
+                    My.Computer.FileSystem.DeleteFile(sFavFolder & sText & ".url", Microsoft.VisualBasic.FileIO.UIOption.AllDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
                     ListViewFavorites.Items.Remove(myItemView) 'Remove from listview
                 End If
 

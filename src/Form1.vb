@@ -1,4 +1,4 @@
-Option Explicit On 'Helps in program debugging by ensuring variables ganes declared with a type other than Variant
+Option Explicit On 'Helps in program debugging by ensuring variables are declared with a type other than Variant
 Imports System.Security.Cryptography
 Imports System.IO
 Imports System.ComponentModel
@@ -119,7 +119,7 @@ Public Class Form1
             sr.Close()
 
 
-            sFn = FI.Name.ToString
+            sFn = FI.Name
             'Remove '.url' from file name
             If sFn.EndsWith(".url") Then
                 iExtLen = sFn.IndexOf(".url")
@@ -165,7 +165,7 @@ Public Class Form1
         Try
             For Each myItemView As ListViewItem In ListViewFavorites.Items.Cast(Of ListViewItem).ToList
                 If myItemView.Checked Then
-                    Dim sText As String = myItemView.Text.ToString
+                    Dim sText As String = myItemView.Text
                     My.Computer.FileSystem.DeleteFile(sFavFolder & sText & ".url", Microsoft.VisualBasic.FileIO.UIOption.AllDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
                     ListViewFavorites.Items.Remove(myItemView) 'Remove from listview
                 End If
@@ -259,7 +259,7 @@ Public Class Form1
             sFavFolder = txtFavFolder.Text.Trim
             Try
                 For Each myItemView As ListViewItem In ListViewFavorites.Items.Cast(Of ListViewItem).ToList
-                    sText = myItemView.Text.ToString
+                    sText = myItemView.Text
                     File.Delete(sFavFolder & sText & ".url")
                     ListViewFavorites.Items.Remove(myItemView) 'Remove from listview
                 Next
@@ -615,7 +615,7 @@ Public Class Form1
             Try
                 For Each myItemView In ListViewFavorites.Items.Cast(Of ListViewItem).ToList
                     If myItemView.Checked Then
-                        sText = myItemView.Text.ToString
+                        sText = myItemView.Text
                         File.Move(sMoveFrom + sText + ".url", sMoveTo + sText + ".url")
                         ListViewFavorites.Items.Remove(myItemView) 'Remove from listview
                     End If
@@ -643,7 +643,7 @@ Public Class Form1
         Try
             For Each myItemView As ListViewItem In ListViewFolders.Items.Cast(Of ListViewItem).ToList
                 If myItemView.Checked Then
-                    sFolderName = myItemView.Text.ToString
+                    sFolderName = myItemView.Text
                     My.Computer.FileSystem.DeleteDirectory(sMainFavFolder & sFolderName, Microsoft.VisualBasic.FileIO.UIOption.AllDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
                     ListViewFolders.Items.Remove(myItemView) 'Remove from listview
                 End If
